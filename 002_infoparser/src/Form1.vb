@@ -1,0 +1,53 @@
+Public Class Form1
+
+    ''' <summary>
+    ''' Shows one message box per parsed command name. A parse failure returns an empty InfoFile, so
+    ''' malformed text shows nothing instead of an error.
+    ''' </summary>
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+        InfoFile.OnError = Sub(ByVal obj As String)
+                               MsgBox(obj)
+                           End Sub
+        For Each cmmnd As Command In InfoFile.FromString(SyntaxRtb1.Text).Commands
+            MsgBox(cmmnd.Name)
+        Next
+    End Sub
+
+    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+        SyntaxRtb1.AddContextMenu()
+        ' One pattern per keyword of the format; the two block keywords differ from the field
+        ' keywords only in the last flag.
+        SyntaxRtb1.AddPattern("author", Color.Black, True, False, False)
+        SyntaxRtb1.AddPattern("name", Color.Black, True, False, False)
+        SyntaxRtb1.AddPattern("version", Color.Black, True, False, False)
+        SyntaxRtb1.AddPattern("description", Color.Black, True, False, False)
+        SyntaxRtb1.AddPattern("usage", Color.Black, True, False, False)
+        SyntaxRtb1.AddPattern("helptext", Color.Black, True, False, False)
+        SyntaxRtb1.AddPattern("arguments", Color.Black, True, False, False)
+        SyntaxRtb1.AddPattern("commands", Color.Black, True, False, True)
+        SyntaxRtb1.AddPattern("command", Color.Black, True, False, True)
+        SyntaxRtb1.AddPattern("'.+'", Color.IndianRed, True, False, False)
+        ' %...% spans get their own colour because FromString discards them before parsing.
+        SyntaxRtb1.AddPattern("%.+%", Color.LawnGreen, False, True, False)
+    End Sub
+
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+        ' Builds a sample description in code and puts its text into the editor.
+        Dim build As New Builder.Builder
+        build.Author = "John Doe"
+        build.Name = "Test"
+        build.Version = "0.0.1"
+        Dim comnd As New Builder.CommandBuilder
+        comnd.Name = "echo"
+        comnd.Description = "echo a text"
+        comnd.HelpText = "ll"
+        comnd.Usage = "echo <f>"
+        comnd.Arguments.Add("-format")
+
+        build.Commands.Add(comnd)
+        comnd.Arguments.RemoveAt(0)
+        comnd.Arguments.Add("-release")
+        build.Commands.Add(comnd)
+        SyntaxRtb1.Text = build.ToString
+    End Sub
+End Class
