@@ -156,7 +156,7 @@ Public Class Player
                 Throw XException.Sender(Me)("Fehler mit folgendem Command:\n'", Cmd, "'\nFehler ", Result, ": ", .Result)
             Finally
                 ' Every command is logged, including failed ones.
-                DBG("Command: ", Cmd, TAB, TAB, "Result: ", .Result)
+                DBG("Command: ", Cmd, vbTab, vbTab, "Result: ", .Result)
             End Try
         End With
     End Function

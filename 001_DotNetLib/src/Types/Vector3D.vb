@@ -47,7 +47,7 @@ Namespace Types
         End Sub
         Sub DrawPoint(ByVal gr As Graphics, ByVal v As Vector3D)
             ' Y is not plotted; Z is scaled by Math.Sqrt(2) and rounded, so Z=10 lands at y 186.
-            gr.DrawRectangle(Pens.Black, New Rectangle(New Point(v.X + 10, 200 - Math.Sqrt(2) * v.Z), New Size(1, 1)))
+            gr.DrawRectangle(Pens.Black, New Rectangle(New Point(v.X + 10, 200 - System.Math.Sqrt(2) * v.Z), New Size(1, 1)))
         End Sub
     End Class
 End Namespace

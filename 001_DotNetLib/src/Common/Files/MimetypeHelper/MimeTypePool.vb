@@ -20,14 +20,14 @@ Namespace Common.Files.MimetypeHelper
 
         ''' <summary>
         ''' The file is written only when it does not exist yet. An existing file is never
-        ''' overwritten here.
+        ''' overwritten here; it is read back instead.
         ''' </summary>
         Public Sub New()
             If Not IsMimeListStored() Then
                 types = GetMimetypes()
                 StoreMimeList()
             Else
-                types = GetMimetypes()
+                types = RestoreMimeList()
             End If
         End Sub
 
@@ -227,13 +227,13 @@ Namespace Common.Files.MimetypeHelper
             Return Description
         End Function
 
-        Public Function IconFromBase64String(ByVal base64 As String) As Drawing.Icon
+        Public Function IconFromBase64String(ByVal base64 As String) As System.Drawing.Icon
             Dim mean As New MemoryStream(System.Convert.FromBase64String(base64))
-            IconFromBase64String = New Drawing.Icon(mean, New Drawing.Size(32, 32))
+            IconFromBase64String = New System.Drawing.Icon(mean, New System.Drawing.Size(32, 32))
             mean.Close()
         End Function
 
-        Public Function IconToBase64String(ByVal image As Drawing.Icon) As String
+        Public Function IconToBase64String(ByVal image As System.Drawing.Icon) As String
             Dim mean As New MemoryStream
             image.Save(mean)
             IconToBase64String = System.Convert.ToBase64String(mean.ToArray)

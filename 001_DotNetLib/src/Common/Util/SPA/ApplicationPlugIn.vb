@@ -6,7 +6,7 @@ Namespace Common.Util.SPA
 ''' <remarks>
 ''' <para>This class is a wrapper for <see cref="IPlugIn"/>: it creates the plug-in instance and passes the <see cref="IPlugInBasedApplication"/> object to the Application property of the plug-in.</para>
 ''' </remarks>
-Friend Class ApplicationPlugIn(Of TPlugIn)
+Public Class ApplicationPlugIn(Of TPlugIn)
     Implements IApplicationPlugIn(Of TPlugIn)
 
     Private m_Name As String

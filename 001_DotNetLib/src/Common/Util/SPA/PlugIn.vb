@@ -37,9 +37,9 @@ End Class
 
 Friend Class PlugInApplication(Of TApp)
     Implements IPlugInApplication(Of TApp)
-    Public ReadOnly Property ApplicationProxy As TApp Implements IPlugInApplication(Of TApp).ApplicationProxy
+    Public Property ApplicationProxy As TApp Implements IPlugInApplication(Of TApp).ApplicationProxy
 
-    Public ReadOnly Property Name As String Implements IPlugInApplication(Of TApp).Name
+    Public Property Name As String Implements IPlugInApplication(Of TApp).Name
 
 End Class
 
