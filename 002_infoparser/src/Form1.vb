@@ -1,8 +1,8 @@
 Public Class Form1
 
     ''' <summary>
-    ''' Shows one message box per parsed command name. A parse failure returns an empty InfoFile, so
-    ''' malformed text shows nothing instead of an error.
+    ''' Shows one message box per parsed command name. A parse failure shows its error through
+    ''' InfoFile.OnError and yields no commands.
     ''' </summary>
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         InfoFile.OnError = Sub(ByVal obj As String)

@@ -26,7 +26,7 @@ Public Class InfoFile
             ' to the last % anywhere in it.
             removedBreaks = Regex.Replace(removedBreaks, "%.+%", "")
             ' The first three ';' parts must be author, name and version in that order. Fewer
-            ' parts throw and end in the empty result.
+            ' parts throw: OnError gets the message and the result is empty.
             Dim infos() As String = removedBreaks.Split(";")
             Dim authors As String = infos(0)
             If authors.StartsWith("author:") Then
@@ -118,6 +118,7 @@ Public Class InfoFile
             End If
             Return FinalObject
         Catch ex As Exception
+            OnError?.Invoke(ex.Message)
             Return New InfoFile
         End Try
     End Function
