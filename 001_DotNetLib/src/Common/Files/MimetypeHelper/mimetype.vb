@@ -1,5 +1,3 @@
-Imports DotNetLib.Common.Others.Anderes
-
 Namespace Common.Files.MimetypeHelper
     ''' <summary>
     ''' One entry of the file-type catalogue: icon, description, extension and content type.
@@ -16,10 +14,6 @@ Namespace Common.Files.MimetypeHelper
             MimeTypeString = description
             Me.Extension = extension
             Me.ContentType = contentType
-        End Sub
-
-        Public Sub New(ByVal bitmap As Bitmap, ByVal description As String, ByVal extension As String, ByVal contentType As String)
-            MyClass.New(BitmapToIcon(bitmap), description, extension, contentType)
         End Sub
 
     End Class
