@@ -9,7 +9,7 @@ Public Class WindowTests
             Assert.Equal({"JohnDoe", "Sample", "1.0"}, {info.Author, info.Name, info.Version})
             Assert.Equal({"echo", "exit"}, info.Commands.Select(Function(c) c.Name))
             Assert.Equal({"-n", "-e"}, info.Commands(0).Arguments)
-            Assert.Equal("writesto the console".Replace(" ", ""), info.Commands(0).HelpText)
+            Assert.Equal("writestotheconsole", info.Commands(0).HelpText)
             Assert.Empty(info.Commands(1).Arguments)
             editor.Select(editor.Text.IndexOf("author"), 6)
             Assert.True(editor.SelectionFont.Bold)
