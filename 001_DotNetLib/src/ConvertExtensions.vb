@@ -46,7 +46,7 @@ Public Module ConvertExtensions
             .Content = IO.File.ReadAllLines(filename)
             ' The extension keeps its leading dot. For example, "report.txt" gives ".txt", and a
             ' name with no dot gives "".
-            .Extension = Path.GetFileName(filename).Replace(System.IO.Path.GetFileNameWithoutExtension(filename), "")
+            .Extension = System.IO.Path.GetExtension(filename)
             .Path = filename
             .Size = FInfo.Length
 

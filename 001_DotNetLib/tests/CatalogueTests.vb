@@ -26,6 +26,7 @@ Public Class MimetypePoolTests
             Dim pdf = first.GetTypeByExtension(".PDF")
             Assert.Equal({"Portable Document Format", ".pdf", "application/pdf"}, {pdf.MimeTypeString, pdf.Extension, pdf.ContentType})
             Assert.NotNull(pdf.MimeIcon)
+            Assert.Equal("True Type Font", first.GetTypeByExtension(".ttf").MimeTypeString)
             Dim unknown = first.GetTypeByExtension(".zzz")
             Assert.Equal({"unbekannte Datei", ".???"}, {unknown.MimeTypeString, unknown.Extension})
             Assert.Equal("Ordner", first.GetFolder.MimeTypeString)

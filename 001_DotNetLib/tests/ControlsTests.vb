@@ -64,6 +64,9 @@ Public Class ControlsTests
             Assert.True(label.Visible)
             box.Text = "x"
             Assert.False(label.Visible)
+            other.Text = "da"
+            Dim shown As New InTextboxLabel(other, "schon da")
+            Assert.False(other.Controls.OfType(Of Label).Single.Visible)
             box.Text = ""
             Assert.True(label.Visible)
 

@@ -23,12 +23,12 @@ Public Class ConvertExtensionsTests
 
     <Fact> Sub ToFileReadsAFileAndOpenStartsIt()
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName
-        Dim script = Path.Combine(dir, "run.sh")
+        Dim script = Path.Combine(dir, "s.sh")
         Dim marker = Path.Combine(dir, "opened")
         IO.File.WriteAllText(script, "#!/bin/sh" & vbLf & "touch " & marker & vbLf)
         Process.Start("chmod", "+x " & script).WaitForExit()
         Dim f = script.ToFile
-        Assert.Equal("run", f.Name)
+        Assert.Equal("s", f.Name)
         Assert.Equal(".sh", f.Extension)
         Assert.Equal({"#!/bin/sh", "touch " & marker}, f.Content)
         Assert.Equal(New FileInfo(script).Length, f.Size)

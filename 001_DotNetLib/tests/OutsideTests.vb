@@ -30,6 +30,7 @@ Friend Class TestServer
                     Do
                         Dim context = _Listener.GetContext
                         Dim body = handler(context.Request)
+                        context.Response.ContentLength64 = body.Length
                         context.Response.OutputStream.Write(body, 0, body.Length)
                         context.Response.Close()
                     Loop
@@ -62,9 +63,15 @@ Public Class RequestTests
         Using bmp As New Bitmap(7, 5)
             bmp.Save(png, Imaging.ImageFormat.Png)
         End Using
-        Using server As New TestServer(Function(r) If(r.Url.AbsolutePath = "/bild.png", png.ToArray, Text.Encoding.UTF8.GetBytes("kein Bild")))
-            Assert.Equal(New Size(7, 5), Draw.ImageFromWeb(server.Url & "bild.png").Size)
+        Dim ports As New List(Of Integer)
+        Using server As New TestServer(Function(r)
+                                           ports.Add(r.RemoteEndPoint.Port)
+                                           Return If(r.Url.AbsolutePath = "/bild.png", png.ToArray, Text.Encoding.UTF8.GetBytes("kein Bild"))
+                                       End Function)
             Assert.Null(Draw.ImageFromWeb(server.Url & "text"))
+            Assert.Equal(New Size(7, 5), Draw.ImageFromWeb(server.Url & "bild.png").Size)
+            ' Only a closed response hands its connection on to the next request.
+            Assert.Equal(ports(0), ports(1))
         End Using
         Assert.Null(Draw.ImageFromWeb("kein url"))
     End Sub
@@ -138,6 +145,11 @@ Public Class PlayerTests
             Assert.Equal(1500, p.Position)
             Assert.Equal({"Position", "IsPlaying", "Position"}, changed.Take(3))
             p.Position = 100
+            Threading.Thread.Sleep(200)
+            p.Resume()
+            Dim reached As New Text.StringBuilder(16)
+            Player.mciSendString("status " & p._ID & " position", reached, 16, IntPtr.Zero)
+            Assert.InRange(CInt(reached.ToString), 300, 1500)
             p.Pause()
             p.Resume()
             p.IsPlaying = False
@@ -148,13 +160,18 @@ Public Class PlayerTests
     End Sub
 
     <Fact> Sub AMissingFileThrowsWithTheCommand()
+        Dim wav = WriteWav(100)
         Using p As New Player
-            Dim ex = Assert.Throws(Of XException)(Sub() p.Open("/keine/datei.wav"))
+            Dim ex = Assert.Throws(Of XException)(Sub() p.Current = "/keine/datei.wav")
+            Assert.Null(p.Current)
+            p.Current = wav
+            Assert.Equal(100, p.Length)
             Assert.StartsWith("Fehler mit folgendem Command:" & vbCr & "'open ""/keine/datei.wav"" alias " & p._ID, ex.Message)
             Assert.Contains("Fehler 275: Cannot find the specified file.", ex.Message)
             Assert.Equal("Player", ex.Source)
             Assert.False(Player.CanPlay("x.wav"))
             Assert.True(Player.CanPlay("X.MP3"))
         End Using
+        IO.File.Delete(wav)
     End Sub
 End Class

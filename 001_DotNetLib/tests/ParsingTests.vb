@@ -90,6 +90,7 @@ Public Class MCITests
         Assert.True(Directory.Exists(dir))
         MCI.SendString("CREATE FILE " & file & " SET eins")
         Assert.Equal("eins", IO.File.ReadAllText(file))
+        MCI.SendString("CREATE FILE " & file)
         MCI.SendString("OPEN FILE " & file & " SET zwei")
         Assert.Equal("zwei", IO.File.ReadAllText(file))
         Assert.Equal(file & Environment.NewLine, MCI.SendString("GET FILES " & dir))
@@ -114,9 +115,11 @@ Public Class ScriptHostTests
         Assert.Equal(2, host.GetFunctionArgsCount("Move"))
         Assert.True(host.ContainsFunction("Move"))
         Assert.True(host.GetFunctionAsBoolean("Move"))
-        Assert.Equal("Move", host.GetFunction("Move"))
+        Assert.Equal("10 20", host.GetFunction("Move"))
         Assert.Null(host.GetFunction("Jump"))
         Assert.Null(host.GetFunctionArgsCount("Jump"))
+        host.Script = "Call Move(10,20)"
+        Assert.Equal("10,20", host.GetFunction("Move"))
         host.Script = "Width=20"
         Assert.Equal("20", host.GetProperty("Width"))
         Assert.Null(host.GetProperty("Height"))

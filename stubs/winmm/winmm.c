@@ -146,6 +146,7 @@ int mciSendStringA(const char *command, char *ret, unsigned int len, void *hwnd)
         d->pos = position(d);
         d->playing = 0;
     } else if (!strcmp(verb, "resume")) {
+        d->pos = position(d);
         d->playing = d->pos < d->length;
         d->started = now_ms();
     } else if (!strcmp(verb, "seek") && sscanf(rest, "to %ld", &value) == 1) {

@@ -26,6 +26,8 @@ Public Class InTextboxLabel
 
         If String.IsNullOrEmpty(box.Text) Then
             label.Show()
+        Else
+            label.Hide()
         End If
     End Sub
 

@@ -72,10 +72,10 @@ Public Class Player
         Set(value As String)
             If _Current = value Then Exit Property
             ' Close clears _Current, so the new value must be assigned after it. Null or empty
-            ' only closes.
+            ' only closes. A file that fails to open is not kept as the current one.
             If Not String.IsNullOrEmpty(_Current) Then Close()
+            If Not String.IsNullOrEmpty(value) Then Open(value)
             _Current = value
-            If Not String.IsNullOrEmpty(_Current) Then Open(_Current)
         End Set
     End Property
     Private _Current As String = Nothing

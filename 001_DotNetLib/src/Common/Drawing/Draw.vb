@@ -16,7 +16,8 @@ Namespace Common.Drawing
         ''' <returns>Wenn es das Bild gibt, Instanz des Bildes, ansonsten NULL</returns>
         Public Shared Function ImageFromWeb(sURL As String) As Image
             ' Any failure, such as a bad address, a network error or non-image data, ends in the
-            ' Catch and returns Nothing.
+            ' Catch and returns Nothing. The response is closed in every case.
+            Dim webResponse As WebResponse = Nothing
             Try
                 ' Open a connection
                 Dim _WebRequest As WebRequest = WebRequest.Create(sURL)
@@ -26,7 +27,7 @@ Namespace Common.Drawing
                 _WebRequest.Method = "GET"
 
                 ' Request response:
-                Dim webResponse As WebResponse = _WebRequest.GetResponse()
+                webResponse = _WebRequest.GetResponse()
 
                 ' Let the DoEvents method let other events to be processed
                 Application.DoEvents()
@@ -37,9 +38,10 @@ Namespace Common.Drawing
 
                 ' Cleanup
                 thisReader.Close()
-                webResponse.Close()
             Catch ex As Exception
                 ImageFromWeb = Nothing
+            Finally
+                If webResponse IsNot Nothing Then webResponse.Close()
             End Try
         End Function
 

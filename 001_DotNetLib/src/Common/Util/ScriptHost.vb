@@ -33,7 +33,7 @@ Public Class ScriptHost
 
             Dim _return As String
 
-            _return = funcname.Replace(remainder, "").Replace("(", "").Replace(")", "")
+            _return = remainder.Replace(funcname, "").Replace("(", "").Replace(")", "")
 
             Return _return
         Else

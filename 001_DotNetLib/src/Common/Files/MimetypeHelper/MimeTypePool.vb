@@ -80,6 +80,7 @@ Namespace Common.Files.MimetypeHelper
             Application(tm)
             Audio(tm)
             Image(tm)
+            Others(tm)
 
             Return tm
         End Function

@@ -29,7 +29,7 @@ Namespace Common.Util.Parsing
                             Return builder.ToString
                         Else
                             If values(0) = "CREATE" AndAlso values(1) = "FILE" Then
-                                IO.File.Create(values(2))
+                                IO.File.Create(values(2)).Close()
                             Else
                                 If values(0) = "CREATE" AndAlso values(1) = "Folder" Then
                                     IO.Directory.CreateDirectory(values(2))
