@@ -22,9 +22,8 @@ Public Class InfoFile
             Dim removedBreaks As String = s.Replace(vbLf, "")
             removedBreaks = removedBreaks.Replace(vbTab, "")
             removedBreaks = removedBreaks.Replace(" ", "")
-            ' With line feeds gone the text is one line, so this drops everything from the first %
-            ' to the last % anywhere in it.
-            removedBreaks = Regex.Replace(removedBreaks, "%.+%", "")
+            ' Each %...% span is dropped on its own, from one % to the next.
+            removedBreaks = Regex.Replace(removedBreaks, "%[^%]*%", "")
             ' The first three ';' parts must be author, name and version in that order. Fewer
             ' parts throw: OnError gets the message and the result is empty.
             Dim infos() As String = removedBreaks.Split(";")

@@ -62,13 +62,16 @@ Public Class SyntaxRtb
 
     ''' <summary>
     ''' Resets the whole text to the plain font, then colours each pattern's matches in the order
-    ''' the patterns were added. The caret and selection are kept.
+    ''' the patterns were added. The caret and selection are kept. Word wrap is off meanwhile,
+    ''' because Mono's RichTextBox loses the formats of a wrapped line when they change.
     ''' </summary>
     Private Sub ColorText()
         If Not SyntaxColoring OrElse _Colouring Then Return
         _Colouring = True
         Dim start As Integer = SelectionStart
         Dim length As Integer = SelectionLength
+        Dim wrap As Boolean = WordWrap
+        WordWrap = False
         SelectAll()
         SelectionColor = ForeColor
         SelectionFont = Font
@@ -79,6 +82,7 @@ Public Class SyntaxRtb
                 SelectionFont = New Font(Font, p.Item3)
             Next
         Next
+        WordWrap = wrap
         [Select](start, length)
         _Colouring = False
     End Sub

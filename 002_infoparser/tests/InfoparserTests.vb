@@ -1,5 +1,8 @@
 Imports infoparser.Builder
 
+' WinForms under Mono is shared by the whole process, so the tests run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class WindowTests
     <Fact> Sub TheSampleParsesToItsCommandsAndIsColoured()
         Using form As New Form1
@@ -57,6 +60,27 @@ Public Class EditorTests
         End Using
     End Sub
 
+    <Fact> Sub ALongLineTypedIntoTheClearedEditorStaysAndParses()
+        Const line = "author:'Ann';name:'Calc';version:'2.1';commands{command{name:'add';description:'adds';usage:'add a b';helptext:'sum';arguments:['-x','-y'];}command{name:'neg';description:'negates';usage:'neg a';helptext:'minus';arguments:null;}}"
+        Using form As New Form1
+            form.Show()
+            Dim editor = form.SyntaxRtb1
+            editor.SelectAll()
+            editor.SelectedText = ""
+            For Each c In line
+                If "})]".Contains(c) Then
+                    ' Steps over the bracket that AutoCloseClips has put in.
+                    editor.SelectionStart += 1
+                Else
+                    ' WM_CHAR, as a key typed on the keyboard sends it.
+                    GetType(RichTextBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(editor, {Message.Create(editor.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+                End If
+            Next
+            Assert.Equal(line, editor.Text)
+            Assert.Equal({"add", "neg"}, InfoFile.FromString(editor.Text).Commands.Select(Function(c) c.Name))
+        End Using
+    End Sub
+
     <Fact> Sub ClosesOpeningBracketsOnlyWhenAsked()
         Using editor As New SyntaxRtb With {.AutoCloseClips = True}
             Press(editor, "("c)
@@ -84,6 +108,12 @@ Public Class InfoFileTests
         End Try
     End Sub
 
+    <Fact> Sub PercentSpansAreDroppedEachOnItsOwn()
+        Dim info = InfoFile.FromString("author:'a';name:'b';version:'c';commands{command{name:'n';helptext:'%x%';}command{name:'o';helptext:'minus %x% sign';}}")
+        Assert.Equal({"n", "o"}, info.Commands.Select(Function(c) c.Name))
+        Assert.Equal("minussign", info.Commands(1).HelpText)
+    End Sub
+
     <Fact> Sub HeaderFieldsArePositional()
         Dim info = InfoFile.FromString("name:'x';author:'y';version:'1';commands{}")
         Assert.Null(info.Author)
@@ -106,9 +136,10 @@ Public Class InfoFileTests
         cmd.Arguments.Add("x")
         Assert.Contains("'x'" & vbLf & "        ];", cmd.ToString.Replace(vbCrLf, vbLf))
         cmd.Arguments.Add("y")
-        Assert.Contains("'x'," & vbLf & "             'y'," & vbLf & "        ];", cmd.ToString.Replace(vbCrLf, vbLf))
         Dim build As New Builder.Builder With {.Author = "a"}
         Assert.StartsWith("author: 'a';", build.ToString)
         Assert.Contains("name: '';", build.ToString)
+        build.Commands.Add(cmd)
+        Assert.Equal({"x", "y"}, InfoFile.FromString(build.ToString).Commands.Single.Arguments)
     End Sub
 End Class

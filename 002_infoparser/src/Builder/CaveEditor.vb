@@ -48,12 +48,12 @@ Public Class CommandBuilder
         Else
             sb.AppendLine("        arguments: [")
             Dim args As String = ""
-            For Each a As String In Arguments
-                ' A lone argument 'x' is written without a comma after it.
-                If Arguments.Count <> 1 Then
-                    args += "             '" + a + "'," + vbLf
+            For i As Integer = 0 To Arguments.Count - 1
+                ' Every argument but the last is followed by a comma.
+                If i < Arguments.Count - 1 Then
+                    args += "             '" + Arguments(i) + "'," + vbLf
                 Else
-                    args += "             '" + a + "'" + vbLf
+                    args += "             '" + Arguments(i) + "'" + vbLf
                 End If
             Next
             ' Drops the final line feed, since AppendLine adds its own line end.
