@@ -75,11 +75,13 @@ Public Class SyntaxRtb
         SelectAll()
         SelectionColor = ForeColor
         SelectionFont = Font
+        Dim plain As String = Text
         For Each p In _Patterns
-            For Each m As Match In p.Item1.Matches(Text)
+            Dim styled As New Font(Font, p.Item3)
+            For Each m As Match In p.Item1.Matches(plain)
                 [Select](m.Index, m.Length)
                 SelectionColor = p.Item2
-                SelectionFont = New Font(Font, p.Item3)
+                SelectionFont = styled
             Next
         Next
         WordWrap = wrap
