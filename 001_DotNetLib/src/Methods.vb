@@ -11,9 +11,10 @@ Public Class Methods
         ' an empty string rather than throwing.
         If ResourceList.Contains(name) Then
             Dim stream As Stream = (Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name))
-            Dim tr As StreamReader = New StreamReader(stream)
-            stream.Position = 0
-            Return tr.ReadToEnd
+            Using tr As StreamReader = New StreamReader(stream)
+                stream.Position = 0
+                Return tr.ReadToEnd
+            End Using
         Else
             Return ""
         End If
@@ -24,11 +25,12 @@ Public Class Methods
         Dim v As Object = Nothing
         If ResourceList.Contains(name) Then
             Dim stream As Stream = (Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name))
-            Dim tr As StreamReader = New StreamReader(stream)
-            stream.Position = 0
-            ' The text is a String, so returns must accept a String; a missing name yields the
-            ' default of returns.
-            v = tr.ReadToEnd
+            Using tr As StreamReader = New StreamReader(stream)
+                stream.Position = 0
+                ' The text is a String, so returns must accept a String; a missing name yields the
+                ' default of returns.
+                v = tr.ReadToEnd
+            End Using
 
         End If
         Return v

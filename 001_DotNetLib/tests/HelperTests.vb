@@ -3,7 +3,7 @@ Imports DotNetLib.Controls.Dragable
 
 Public Class ModHelpersTests
     <Fact> Sub StrConcatTurnsUnescapedLineFeedsIntoBreaks()
-        Assert.Equal("a" & vbCr & "b", StrConcat("a\nb"))
+        Assert.Equal("a" & vbLf & "b", StrConcat("a\nb"))
         Assert.Equal("a\\nb", StrConcat("a\\nb"))
         Assert.Equal("x NULL 1", StrConcat("x ", Nothing, " ", 1))
         Assert.Equal("path: C:\new", StrConcat("path: \x", "C:\new"))
@@ -20,7 +20,7 @@ Public Class ModHelpersTests
         Finally
             Console.SetOut(old)
         End Try
-        Assert.Equal("a" & vbCr & "1" & Environment.NewLine, sw.ToString)
+        Assert.Equal("a" & vbLf & "1" & Environment.NewLine, sw.ToString)
     End Sub
 
     <Fact> Sub StrJoinAssignSaveIsBetween()

@@ -110,6 +110,18 @@ Public Class UserTests
             site.Kill()
         End Try
     End Sub
+
+    <Fact> Sub LoginPostsNameAndPasswordOutsideTheUrl()
+        Dim seen As String = Nothing
+        Using server As New TestServer(Function(r)
+                                           seen = r.HttpMethod & " " & r.RawUrl & " " & New StreamReader(r.InputStream).ReadToEnd
+                                           Return Text.Encoding.UTF8.GetBytes("True")
+                                       End Function)
+            Dim anna As New User("anna", "geheim", server.Url & "site")
+            Assert.True(anna.Login(anna))
+        End Using
+        Assert.Equal("POST /site/login.php?action=login user=anna&pass=geheim", seen)
+    End Sub
 End Class
 
 Public Class PlayerTests
@@ -166,7 +178,7 @@ Public Class PlayerTests
             Assert.Null(p.Current)
             p.Current = wav
             Assert.Equal(100, p.Length)
-            Assert.StartsWith("Fehler mit folgendem Command:" & vbCr & "'open ""/keine/datei.wav"" alias " & p._ID, ex.Message)
+            Assert.StartsWith("Fehler mit folgendem Command:" & vbLf & "'open ""/keine/datei.wav"" alias " & p._ID, ex.Message)
             Assert.Contains("Fehler 275: Cannot find the specified file.", ex.Message)
             Assert.Equal("Player", ex.Source)
             Assert.False(Player.CanPlay("x.wav"))

@@ -12,6 +12,8 @@ Public Class TermTests
         Assert.Equal(1, Term.Split("20/4/5").Value)
         Assert.Equal(2, Term.Split("-3+5").Value)
         Assert.Equal(4, Term.Split("7/2").Value)
+        Assert.Equal(6, Term.Split("8*3/4").Value)
+        Assert.Equal(-6, Term.Split("2*-3").Value)
     End Sub
 
     <Fact> Sub ANonNumberThrows()

@@ -1,7 +1,7 @@
 ' Stand-in for the sign-in site that DotNetLib's Common.Security.User.User talks to. It is not the
 ' real service: a small HTTP server on 127.0.0.1 that answers login.php under any path.
 '   LoginSite.exe PORT user:password [user:password ...]
-'   login.php?action=login&user=U&pass=P   -> "True" when P is U's password, else "False"
+'   login.php?action=login, POST body user=U&pass=P -> "True" when P is U's password, else "False"
 '   login.php?action=logout&user=U         -> "1" when U was logged in (and logs U out), else "0"
 Imports System.Net
 
@@ -19,7 +19,8 @@ Module Program
         Console.WriteLine("LoginSite listening on 127.0.0.1:" & args(0))
         Do
             Dim context = listener.GetContext()
-            Dim query = context.Request.QueryString
+            Dim query As New Specialized.NameValueCollection(context.Request.QueryString)
+            If context.Request.HasEntityBody Then query.Add(Web.HttpUtility.ParseQueryString(New IO.StreamReader(context.Request.InputStream).ReadToEnd))
             Dim user = If(query("user"), "")
             Dim answer As String = "0"
             If Not context.Request.Url.AbsolutePath.EndsWith("login.php") Then

@@ -10,6 +10,10 @@ Partial Class Newsticker
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing Then
+                Timer1.Dispose()
+                If hGraphics IsNot Nothing Then hGraphics.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try

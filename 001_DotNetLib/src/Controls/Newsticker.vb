@@ -54,18 +54,19 @@ Public Class Newsticker
             Text = "XML - News - Ticker..."
 
             'Initialize the Reader and pass the XML File
-            Dim Reader As New XmlTextReader(Filename)
-            ' With no resolver, the reader does not fetch external resources such as DTDs.
-            Reader.XmlResolver = Nothing
+            Using Reader As New XmlTextReader(Filename)
+                ' With no resolver, the reader does not fetch external resources such as DTDs.
+                Reader.XmlResolver = Nothing
 
-            'Read each element one by one
-            While (Reader.Read())
-                'Check the type of node if  it is text
-                If (Reader.NodeType = XmlNodeType.Text) Then
-                    ' Anhängen Sie jedes Element an unseren Frameartikel Variable "msg"
-                    msg = msg + "  " + Reader.Value.ToString
-                End If
-            End While
+                'Read each element one by one
+                While (Reader.Read())
+                    'Check the type of node if  it is text
+                    If (Reader.NodeType = XmlNodeType.Text) Then
+                        ' Anhängen Sie jedes Element an unseren Frameartikel Variable "msg"
+                        msg = msg + "  " + Reader.Value.ToString
+                    End If
+                End While
+            End Using
 
             With Timer1
                 .Interval = 100

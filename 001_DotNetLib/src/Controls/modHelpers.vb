@@ -33,8 +33,8 @@ Public Module modHelpers
                 ' over to the next argument.
                 Elements(i) = "NULL"
             ElseIf Export Then
-                ' Unescaped "\n" sequences become a carriage return.
-                Elements(i) = _LineFeedRegex.Replace(Args(i).ToString(), vbCr)
+                ' Unescaped "\n" sequences become a line feed.
+                Elements(i) = _LineFeedRegex.Replace(Args(i).ToString(), vbLf)
             Else
                 Elements(i) = Args(i).ToString()
                 Export = True

@@ -33,14 +33,20 @@ Namespace Math
                 Return New Addition(t.Substring(0, idx), t.Substring(idx + 1))
             End If
 
-            ' The last minus is used so chains group from the left: "9-4-2" gives (9-4)-2 = 3.
+            ' The last minus is used so chains group from the left: "9-4-2" gives (9-4)-2 = 3. A
+            ' minus right after an operator is a sign: "2*-3" gives 2*(-3).
             idx = t.LastIndexOf("-")
+            While idx > 0 AndAlso "+-*/".Contains(t(idx - 1))
+                idx = t.LastIndexOf("-", idx - 1)
+            End While
             If idx > 0 Then
                 Return New Subtraction(t.Substring(0, idx), t.Substring(idx + 1))
             End If
 
-            idx = t.IndexOf("*")
-            If idx > 0 Then
+            ' The later of the last star and the last slash is split first, so "8*3/4" gives
+            ' (8*3)/4 = 6.
+            idx = t.LastIndexOf("*")
+            If idx > 0 AndAlso idx > t.LastIndexOf("/") Then
                 Return New Multiplication(t.Substring(0, idx), t.Substring(idx + 1))
             End If
 

@@ -32,9 +32,13 @@ Namespace Common.Drawing
                 ' Let the DoEvents method let other events to be processed
                 Application.DoEvents()
 
-                ' convert webstream to image
+                ' convert webstream to image; the image keeps its own copy of the data, since it
+                ' may read its source stream again when it is drawn or saved.
                 Dim thisReader As New StreamReader(webResponse.GetResponseStream())
-                ImageFromWeb = Image.FromStream(thisReader.BaseStream)
+                Dim imageData As New MemoryStream()
+                thisReader.BaseStream.CopyTo(imageData)
+                imageData.Position = 0
+                ImageFromWeb = Image.FromStream(imageData)
 
                 ' Cleanup
                 thisReader.Close()

@@ -47,7 +47,9 @@ Public Class JammingGenerator
             For y As Integer = 0 To Size.Height - 1 Step 2
                 Dim dif As Integer = If(_Random.Next(0, 2) = 0, 30, 45)
 
-                g.FillRectangle(New SolidBrush(Color.FromArgb(255, dif, dif, dif)), New Rectangle(New Point(x, y), New Size(2, 2)))
+                Using speckle As New SolidBrush(Color.FromArgb(255, dif, dif, dif))
+                    g.FillRectangle(speckle, New Rectangle(New Point(x, y), New Size(2, 2)))
+                End Using
             Next
         Next
 
@@ -59,7 +61,10 @@ Public Class JammingGenerator
         End If
 
 
-        g.FillRectangle(New SolidBrush(Color.FromArgb(20, Color.White)), New Rectangle(0, CInt(Me._CurrentJammingY), Size.Width, Me._CurrentJammingHeight))
+        Using band As New SolidBrush(Color.FromArgb(20, Color.White))
+            g.FillRectangle(band, New Rectangle(0, CInt(Me._CurrentJammingY), Size.Width, Me._CurrentJammingHeight))
+        End Using
+        g.Dispose()
         ' CInt rounds to the nearest integer, so the drawn band moves 4 or 5 pixels per frame.
         Me._CurrentJammingY += 4.5
         ' The band restarts only after it has scrolled its own height past the bottom edge. With a

@@ -178,7 +178,9 @@ Namespace Common.Files.MimetypeHelper
         Private Function GetExtensionDefaultValue(ByVal Extension As String) As String
             ' If the key cannot be opened, GetValue is called on Nothing and throws. GetMimetypes
             ' catches that and returns the built-in list.
-            Dim ExtensionDefaultValue As String = DirectCast(Registry.ClassesRoot.OpenSubKey(Extension).GetValue(""), String)
+            Dim ExtensionKey As RegistryKey = Registry.ClassesRoot.OpenSubKey(Extension)
+            Dim ExtensionDefaultValue As String = DirectCast(ExtensionKey.GetValue(""), String)
+            ExtensionKey.Close()
 
             If ExtensionDefaultValue Is Nothing OrElse ExtensionDefaultValue = String.Empty Then
                 ' "n" marks an extension with no class name. HasAssociatedIcon and
@@ -196,11 +198,15 @@ Namespace Common.Files.MimetypeHelper
                     Return False
                 End If
 
-                If Not Registry.ClassesRoot.OpenSubKey(ExtensionDefaultValue) Is Nothing Then
+                Dim ClassKey As RegistryKey = Registry.ClassesRoot.OpenSubKey(ExtensionDefaultValue)
+                If Not ClassKey Is Nothing Then
                     ' Registry key names are case-insensitive, so this also finds "DefaultIcon".
-                    If Registry.ClassesRoot.OpenSubKey(ExtensionDefaultValue).OpenSubKey("defaulticon") Is Nothing Then
+                    Dim IconKey As RegistryKey = ClassKey.OpenSubKey("defaulticon")
+                    ClassKey.Close()
+                    If IconKey Is Nothing Then
                         Return False
                     End If
+                    IconKey.Close()
                     Return True
                 Else
                     Return False

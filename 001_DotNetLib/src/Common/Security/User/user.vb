@@ -23,7 +23,8 @@ Public Class User
         Passwort = pass
     End Sub
     Public Function Login(ByVal u As User) As Boolean
-        LoggedIn = Boolean.Parse(Request.GetString(URL & "\login.php?action=login&" & "user=" + QueryValue(u.Username) + "&pass=" + QueryValue(u.Passwort)))
+        ' The name and password travel in the POST body, not in the URL.
+        LoggedIn = Boolean.Parse(Request.SendString(URL & "\login.php?action=login", "user=" + QueryValue(u.Username) + "&pass=" + QueryValue(u.Passwort)))
         ck = u
         Return LoggedIn
     End Function
