@@ -42,9 +42,9 @@ Public Class InfoFile
                 versionText = versionText.Remove(0, "version:".Length).Replace("'", "")
                 FinalObject.Version = versionText
             End If
-            ' Example: "author:'a';name:'b';version:'c';commands{...}" becomes ";;;commands{...}",
-            ' and removing 3 characters leaves "commands{...}".
-            Dim commandsText As String = removedBreaks.Replace(infos(0), "").Replace(infos(1), "").Replace(infos(2), "").Remove(0, 3)
+            ' Example: "author:'a';name:'b';version:'c';commands{...}" loses its first three parts
+            ' and their three ';', which leaves "commands{...}".
+            Dim commandsText As String = removedBreaks.Remove(0, infos(0).Length + infos(1).Length + infos(2).Length + 3)
             Dim cmmdNames() As String = commandsText.Split("{")
             If cmmdNames(0) = "commands" Then
                 Dim commandsWithoutType As String = commandsText.Remove(0, "commands".Length).Remove(0, 1)

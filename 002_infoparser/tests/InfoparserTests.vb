@@ -114,6 +114,11 @@ Public Class InfoFileTests
         Assert.Equal("minussign", info.Commands(1).HelpText)
     End Sub
 
+    <Fact> Sub ACommandMayBeNamedLikeTheTool()
+        Dim info = InfoFile.FromString("author:'a';name:'echo';version:'1';commands{command{name:'echo';}}")
+        Assert.Equal({"echo", "echo"}, {info.Name, info.Commands.Single.Name})
+    End Sub
+
     <Fact> Sub HeaderFieldsArePositional()
         Dim info = InfoFile.FromString("name:'x';author:'y';version:'1';commands{}")
         Assert.Null(info.Author)
