@@ -135,9 +135,9 @@ Public Class Player
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         MyBase.WndProc(m)
-        ' A wParam of 1 is SUCCESSFUL, meaning play reached the end. Clearing IsPlaying stops the
-        ' timer and Position 0 seeks back.
-        If m.Msg = MM_MCINOTIFY AndAlso m.WParam.ToInt32 = 1 Then
+        ' SUCCESSFUL means play reached the end. Clearing IsPlaying stops the timer and Position 0
+        ' seeks back.
+        If m.Msg = MM_MCINOTIFY AndAlso m.WParam.ToInt32 = MCI_NOTIFY.SUCCESSFUL Then
             IsPlaying = False
             Position = 0
         End If
