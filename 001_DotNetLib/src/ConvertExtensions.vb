@@ -68,7 +68,7 @@ Public Module ConvertExtensions
 #Region "Open"
 
     <Runtime.CompilerServices.Extension()> Public Function Open(file As Types.File)
-        Process.Start(file.Path.ToString)
+        Process.Start(file.Path)
         ' This always returns True, so a failure inside Process.Start surfaces only as an
         ' exception.
         Return True

@@ -5,12 +5,10 @@ Public Class Methods
         Return Reflection.Assembly.GetExecutingAssembly.GetManifestResourceNames
     End Function
     Public Shared Function GetEmbeddedResource(ByVal name As String) As String
-        Dim Resources As String() = Methods.GetEmebeddedNames()
-        Dim ResourceList = Resources.ToList
         ' Matching is exact and case-sensitive on the full manifest name; an unknown name returns
         ' an empty string rather than throwing.
-        If ResourceList.Contains(name) Then
-            Dim stream As Stream = (Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name))
+        If GetEmebeddedNames().Contains(name) Then
+            Dim stream As Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name)
             Using tr As StreamReader = New StreamReader(stream)
                 stream.Position = 0
                 Return tr.ReadToEnd
@@ -20,11 +18,9 @@ Public Class Methods
         End If
     End Function
     Public Shared Function GetEmbeddedResource(Of returns)(ByVal name As String) As returns
-        Dim Resources As String() = Methods.GetEmebeddedNames()
-        Dim ResourceList = Resources.ToList
         Dim v As Object = Nothing
-        If ResourceList.Contains(name) Then
-            Dim stream As Stream = (Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name))
+        If GetEmebeddedNames().Contains(name) Then
+            Dim stream As Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name)
             Using tr As StreamReader = New StreamReader(stream)
                 stream.Position = 0
                 ' The text is a String, so returns must accept a String; a missing name yields the

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Windows.Forms
 Imports System.Xml
 Imports System.Drawing
@@ -35,9 +34,6 @@ Public Class Newsticker
             x = .Width
             y = 50
         End With
-
-        ' Den vollständigen Pfad zu unserer XML-Datei entwickeln
-        Dim fullPath As String = Path.Combine(Helpers.AppPath, "test.xml")
     End Sub
 
     Sub New()
@@ -63,7 +59,7 @@ Public Class Newsticker
                     'Check the type of node if  it is text
                     If (Reader.NodeType = XmlNodeType.Text) Then
                         ' Anhängen Sie jedes Element an unseren Frameartikel Variable "msg"
-                        msg = msg + "  " + Reader.Value.ToString
+                        msg = msg + "  " + Reader.Value
                     End If
                 End While
             End Using
@@ -80,11 +76,10 @@ Public Class Newsticker
             ' Length is the drawn pixel width of msg, and Tick uses it to tell when the text has
             ' fully left the left edge. hGraphics comes from the Load handler, so the control must
             ' be loaded first.
-            Dim sz As SizeF = hGraphics.MeasureString(msg, fnt)
-            Length = sz.Width
+            Length = hGraphics.MeasureString(msg, fnt).Width
 
         Catch e As Exception
-            MessageBox.Show(e.Message.ToString(), "Info")
+            MessageBox.Show(e.Message, "Info")
         End Try
     End Sub
 
@@ -102,11 +97,10 @@ Public Class Newsticker
             'Fonts and measurements:
             fnt = New Font("Times New Roman", 22, FontStyle.Italic Or FontStyle.Bold, GraphicsUnit.Pixel)
 
-            Dim sz As SizeF = hGraphics.MeasureString(msg, fnt)
-            Length = sz.Width
+            Length = hGraphics.MeasureString(msg, fnt).Width
 
         Catch e As Exception
-            MessageBox.Show(e.Message.ToString(), "Info")
+            MessageBox.Show(e.Message, "Info")
         End Try
     End Sub
 

@@ -19,10 +19,8 @@ Namespace Types
         ''' Expects "x;y", e.g. "3;4"; text without ';' throws IndexOutOfRangeException.
         ''' </summary>
         Sub New(ByVal s As String)
-            Dim parsedX As Integer = CTypeDynamic(s.Split(";")(0), GetType(Integer))
-            Dim parsedY As Integer = CTypeDynamic(s.Split(";")(1), GetType(Integer))
-            Me.X = parsedX
-            Me.Y = parsedY
+            Me.X = s.Split(";")(0)
+            Me.Y = s.Split(";")(1)
         End Sub
         Public Shared Operator +(ByVal Vector1 As Vector2D, ByVal Vector2 As Vector2D) As Vector2D
             Return New Vector2D(Vector1.X + Vector2.X, Vector1.Y + Vector2.Y)

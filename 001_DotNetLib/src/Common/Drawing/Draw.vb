@@ -34,14 +34,10 @@ Namespace Common.Drawing
 
                 ' convert webstream to image; the image keeps its own copy of the data, since it
                 ' may read its source stream again when it is drawn or saved.
-                Dim thisReader As New StreamReader(webResponse.GetResponseStream())
                 Dim imageData As New MemoryStream()
-                thisReader.BaseStream.CopyTo(imageData)
+                webResponse.GetResponseStream().CopyTo(imageData)
                 imageData.Position = 0
                 ImageFromWeb = Image.FromStream(imageData)
-
-                ' Cleanup
-                thisReader.Close()
             Catch ex As Exception
                 ImageFromWeb = Nothing
             Finally

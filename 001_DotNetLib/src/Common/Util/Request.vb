@@ -36,10 +36,9 @@ Namespace Common.Util
         ''' </summary>
         ''' <param name="url">Die url an welche herangetreten werden soll</param>
         Public Shared Function GetStringLines(url As String) As String()
-            Dim str As String = GetString(url)
             ' The text is split only on LF, so CRLF text keeps a trailing CR: "a" & vbCrLf & "b"
             ' gives "a" & vbCr and "b".
-            Return str.Split(vbLf)
+            Return GetString(url).Split(vbLf)
         End Function
 #End Region
 

@@ -31,11 +31,7 @@ Public Class ScriptHost
             Dim remainder As String
             remainder = withoutCaller.Replace(funcname + " ", "")
 
-            Dim _return As String
-
-            _return = remainder.Replace(funcname, "").Replace("(", "").Replace(")", "")
-
-            Return _return
+            Return remainder.Replace(funcname, "").Replace("(", "").Replace(")", "")
         Else
             Return Nothing
         End If
@@ -49,14 +45,6 @@ Public Class ScriptHost
         ' The result depends only on whether the script, without the keyword, starts with
         ' funkname.
         If withoutCaller.StartsWith(funkname) Then
-            Dim remainder As String
-
-            remainder = withoutCaller.Replace(funkname + " ", "")
-
-
-            Dim _return As String
-            _return = funkname.Replace(remainder, "").Replace("(", "").Replace(")", "")
-
             Return True
         Else
             Return False

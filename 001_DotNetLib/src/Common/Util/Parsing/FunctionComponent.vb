@@ -197,8 +197,7 @@ Namespace Common.Util.Parsing
             ' reach isstring and can lose their quotes.
             If s.Value.IsInteger Then Return ArgumentType.Integer
             If s.Value.IsBoolean Then Return ArgumentType.Boolean
-            ' isstring returns the text "True" or "False", which is converted to Boolean here. It
-            ' also strips the quotes, so the URL and mail checks see the inner text.
+            ' isstring also strips the quotes, so the URL and mail checks see the inner text.
             If isstring(s) Then
                 If s.Value.IsValidUrl = True Then
                     Return ArgumentType.URLString
@@ -217,7 +216,7 @@ Namespace Common.Util.Parsing
         ''' Prüft ob es ein string ist
         ''' </summary>
         ''' <param name="s">Der Wert welchen geprüft werden soll</param>
-        Private Function isstring(ByVal s As Argument) As String
+        Private Function isstring(ByVal s As Argument) As Boolean
             ' A value of a single "'" passes both tests. After the first Remove it is empty, the
             ' second Remove throws, and Catch swallows it. Value is left empty and True is
             ' returned.

@@ -48,7 +48,7 @@ Namespace Common.Util.Parsing
                     If values(0) = "OPEN" AndAlso values(1) = "FILE" AndAlso values(3) = "SET" Then
                         ' The file is read first, so "OPEN FILE" with "SET" requires an existing
                         ' file and throws otherwise.
-                        Dim unset As String = My.Computer.FileSystem.ReadAllText(values(2))
+                        My.Computer.FileSystem.ReadAllText(values(2))
                         ' This replaces the whole content with the fifth word, which therefore
                         ' cannot contain spaces.
                         My.Computer.FileSystem.WriteAllText(values(2), values(4), False)
@@ -71,7 +71,7 @@ Namespace Common.Util.Parsing
             End Select
             ' Every command without a listing returns the text "False": "CREATE Folder C:\x"
             ' returns "False".
-            Return CType("False", Char())
+            Return "False"
         End Function
 #End Region
 
