@@ -22,7 +22,7 @@ Public Class InTextboxLabel
         label.ForeColor = SystemColors.ActiveBorder
         box.Controls.Add(label)
         label.Dock = DockStyle.Fill
-        AddHandler label.Click, AddressOf panel_Click
+        AddHandler label.Click, AddressOf label_Click
 
         If String.IsNullOrEmpty(box.Text) Then
             label.Show()
@@ -40,7 +40,7 @@ Public Class InTextboxLabel
 
     End Sub
 
-    Private Sub panel_Click(sender As Object, e As EventArgs)
+    Private Sub label_Click(sender As Object, e As EventArgs)
         ' The label covers the box and takes the click, so focus has to be moved into the box by
         ' hand.
         label.Hide()

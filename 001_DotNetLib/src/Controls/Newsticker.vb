@@ -24,7 +24,7 @@ Public Class Newsticker
     ''' This handles Load. x starts at Width so the text enters from the right edge, and y fixes the
     ''' baseline offset at 50 px.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub Newsticker_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
             Handles MyBase.Load
 
         With Me
@@ -127,14 +127,14 @@ Public Class Newsticker
         End Try
     End Sub
 
-    Private Sub Form1_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub Newsticker_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) _
           Handles MyBase.MouseHover
         ' Hovering pauses the scroll. Leaving restarts the timer even if no text was ever loaded.
         Timer1.Stop()
     End Sub
 
 
-    Private Sub Form1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub Newsticker_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
             Handles MyBase.MouseLeave
         Timer1.Start()
     End Sub

@@ -6,12 +6,9 @@ Namespace Common.Databases
         Public Kennzeichen As String
         Public Kreis As String
 
-        ''' <summary>
-        ''' The first argument goes to Kennzeichen, the second to Kreis.
-        ''' </summary>
-        Public Sub New(entry1 As String, entry2 As String)
-            Kennzeichen = entry1
-            Kreis = entry2
+        Public Sub New(kennzeichen As String, kreis As String)
+            Me.Kennzeichen = kennzeichen
+            Me.Kreis = kreis
         End Sub
 
     End Class

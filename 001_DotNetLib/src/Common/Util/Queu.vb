@@ -37,9 +37,9 @@ Namespace Common.Util
         ''' take 1.5 s. Changing the entries from an OnRun handler throws during the loop.
         ''' </summary>
         Public Sub Run()
-            For Each entr As KeyValuePair(Of String, Integer) In _entries
-                RaiseEvent OnRun(entr.Key)
-                Threading.Thread.Sleep(entr.Value)
+            For Each entry As KeyValuePair(Of String, Integer) In _entries
+                RaiseEvent OnRun(entry.Key)
+                Threading.Thread.Sleep(entry.Value)
             Next
         End Sub
 #End Region
@@ -78,9 +78,9 @@ Namespace Common.Util
 
 #Region "Run"
         Public Sub Run()
-            For Each entr As KeyValuePair(Of T, Integer) In _entries
-                RaiseEvent OnRun(entr.Key)
-                Threading.Thread.Sleep(entr.Value)
+            For Each entry As KeyValuePair(Of T, Integer) In _entries
+                RaiseEvent OnRun(entry.Key)
+                Threading.Thread.Sleep(entry.Value)
             Next
         End Sub
 #End Region

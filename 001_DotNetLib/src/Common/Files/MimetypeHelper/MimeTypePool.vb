@@ -235,16 +235,16 @@ Namespace Common.Files.MimetypeHelper
         End Function
 
         Public Function IconFromBase64String(ByVal base64 As String) As System.Drawing.Icon
-            Dim mean As New MemoryStream(System.Convert.FromBase64String(base64))
-            IconFromBase64String = New System.Drawing.Icon(mean, New System.Drawing.Size(32, 32))
-            mean.Close()
+            Dim stream As New MemoryStream(System.Convert.FromBase64String(base64))
+            IconFromBase64String = New System.Drawing.Icon(stream, New System.Drawing.Size(32, 32))
+            stream.Close()
         End Function
 
         Public Function IconToBase64String(ByVal image As System.Drawing.Icon) As String
-            Dim mean As New MemoryStream
-            image.Save(mean)
-            IconToBase64String = System.Convert.ToBase64String(mean.ToArray)
-            mean.Close()
+            Dim stream As New MemoryStream
+            image.Save(stream)
+            IconToBase64String = System.Convert.ToBase64String(stream.ToArray)
+            stream.Close()
         End Function
 
         Public Function GetTypeByExtension(ByVal Extension As String) As mimetype

@@ -190,18 +190,18 @@ Namespace Common.Util.Parsing
         ''' <summary>
         ''' Wandelt aus dem übergebenen string den Typ heraus
         ''' </summary>
-        ''' <param name="s">Der string welcher parsed werden soll</param>
+        ''' <param name="arg">Das Argument, dessen Wert geparsed werden soll</param>
         ''' <remarks>Unterstützt die Auswertung aller werten aus dem FunctionComponent.ArgumentType enum</remarks>
-        Private Function ParseType(s As Argument) As ArgumentType
+        Private Function ParseType(arg As Argument) As ArgumentType
             ' Integer and Boolean are tested before quotes, so only values failing both checks
             ' reach isstring and can lose their quotes.
-            If s.Value.IsInteger Then Return ArgumentType.Integer
-            If s.Value.IsBoolean Then Return ArgumentType.Boolean
+            If arg.Value.IsInteger Then Return ArgumentType.Integer
+            If arg.Value.IsBoolean Then Return ArgumentType.Boolean
             ' isstring also strips the quotes, so the URL and mail checks see the inner text.
-            If isstring(s) Then
-                If s.Value.IsValidUrl = True Then
+            If isstring(arg) Then
+                If arg.Value.IsValidUrl = True Then
                     Return ArgumentType.URLString
-                ElseIf s.Value.isValidMail = True Then
+                ElseIf arg.Value.isValidMail = True Then
                     Return ArgumentType.MailString
                 Else
                     Return ArgumentType.String
@@ -215,15 +215,15 @@ Namespace Common.Util.Parsing
         ''' <summary>
         ''' Prüft ob es ein string ist
         ''' </summary>
-        ''' <param name="s">Der Wert welchen geprüft werden soll</param>
-        Private Function isstring(ByVal s As Argument) As Boolean
+        ''' <param name="arg">Das Argument, dessen Wert geprüft werden soll</param>
+        Private Function isstring(ByVal arg As Argument) As Boolean
             ' A value of a single "'" passes both tests. After the first Remove it is empty, the
             ' second Remove throws, and Catch swallows it. Value is left empty and True is
             ' returned.
-            If s.Value.StartsWith("'") AndAlso s.Value.EndsWith("'") Then
+            If arg.Value.StartsWith("'") AndAlso arg.Value.EndsWith("'") Then
                 Try
-                    s.Value = s.Value.Remove(0, 1) 'Erstes Gänsefüßchen entfernen
-                    s.Value = s.Value.Remove(s.Value.Length - 1, 1) 'Letztes Gänsefüßchen entfernen
+                    arg.Value = arg.Value.Remove(0, 1) 'Erstes Gänsefüßchen entfernen
+                    arg.Value = arg.Value.Remove(arg.Value.Length - 1, 1) 'Letztes Gänsefüßchen entfernen
                 Catch : End Try
                 Return True
             Else
