@@ -8,8 +8,8 @@ Public Class Form1
         InfoFile.OnError = Sub(ByVal obj As String)
                                MsgBox(obj)
                            End Sub
-        For Each cmmnd As Command In InfoFile.FromString(SyntaxRtb1.Text).Commands
-            MsgBox(cmmnd.Name)
+        For Each command As Command In InfoFile.FromString(SyntaxRtb1.Text).Commands
+            MsgBox(command.Name)
         Next
     End Sub
 
@@ -37,17 +37,17 @@ Public Class Form1
         build.Author = "John Doe"
         build.Name = "Test"
         build.Version = "0.0.1"
-        Dim comnd As New Builder.CommandBuilder
-        comnd.Name = "echo"
-        comnd.Description = "echo a text"
-        comnd.HelpText = "ll"
-        comnd.Usage = "echo <f>"
-        comnd.Arguments.Add("-format")
+        Dim command As New Builder.CommandBuilder
+        command.Name = "echo"
+        command.Description = "echo a text"
+        command.HelpText = "ll"
+        command.Usage = "echo <f>"
+        command.Arguments.Add("-format")
 
-        build.Commands.Add(comnd)
-        comnd.Arguments.RemoveAt(0)
-        comnd.Arguments.Add("-release")
-        build.Commands.Add(comnd)
+        build.Commands.Add(command)
+        command.Arguments.RemoveAt(0)
+        command.Arguments.Add("-release")
+        build.Commands.Add(command)
         SyntaxRtb1.Text = build.ToString
     End Sub
 End Class

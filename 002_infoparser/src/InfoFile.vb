@@ -27,15 +27,15 @@ Public Class InfoFile
             ' The first three ';' parts must be author, name and version in that order. Fewer
             ' parts throw: OnError gets the message and the result is empty.
             Dim infos() As String = removedBreaks.Split(";")
-            Dim authors As String = infos(0)
-            If authors.StartsWith("author:") Then
-                authors = authors.Remove(0, "author:".Length).Replace("'", "")
-                FinalObject.Author = authors
+            Dim authorText As String = infos(0)
+            If authorText.StartsWith("author:") Then
+                authorText = authorText.Remove(0, "author:".Length).Replace("'", "")
+                FinalObject.Author = authorText
             End If
-            Dim names As String = infos(1)
-            If names.StartsWith("name:") Then
-                names = names.Remove(0, "name:".Length).Replace("'", "")
-                FinalObject.Name = names
+            Dim nameText As String = infos(1)
+            If nameText.StartsWith("name:") Then
+                nameText = nameText.Remove(0, "name:".Length).Replace("'", "")
+                FinalObject.Name = nameText
             End If
             Dim versionText As String = infos(2)
             If versionText.StartsWith("version:") Then
@@ -45,56 +45,56 @@ Public Class InfoFile
             ' Example: "author:'a';name:'b';version:'c';commands{...}" loses its first three parts
             ' and their three ';', which leaves "commands{...}".
             Dim commandsText As String = removedBreaks.Remove(0, infos(0).Length + infos(1).Length + infos(2).Length + 3)
-            Dim cmmdNames() As String = commandsText.Split("{")
-            If cmmdNames(0) = "commands" Then
+            Dim commandsParts() As String = commandsText.Split("{")
+            If commandsParts(0) = "commands" Then
                 Dim commandsWithoutType As String = commandsText.Remove(0, "commands".Length).Remove(0, 1)
                 commandsWithoutType = commandsWithoutType.Remove(commandsWithoutType.Length - 1, 1)
                 ' Each command block ends in '}', so a line feed after it splits the blocks. The
                 ' piece after the final '}' is empty and fails the "command" check.
                 commandsWithoutType = commandsWithoutType.Replace("}", "}" & vbLf)
-                Dim arrCommands() As String = commandsWithoutType.Split(vbLf)
-                For Each cmmd In arrCommands
-                    Dim tmp() As String = cmmd.Split("{")
-                    If tmp(0) = "command" Then
-                        Dim cmmdText As String = cmmd
-                        cmmdText = cmmdText.Remove(0, "command".Length)
-                        cmmdText = cmmdText.Remove(0, 1)
-                        cmmdText = cmmdText.Remove(cmmdText.Length - 1, 1)
+                Dim commandBlocks() As String = commandsWithoutType.Split(vbLf)
+                For Each commandBlock In commandBlocks
+                    Dim blockParts() As String = commandBlock.Split("{")
+                    If blockParts(0) = "command" Then
+                        Dim commandText As String = commandBlock
+                        commandText = commandText.Remove(0, "command".Length)
+                        commandText = commandText.Remove(0, 1)
+                        commandText = commandText.Remove(commandText.Length - 1, 1)
                         ' Each field value loses one character at each end for its quotes:
                         ' name:'echo' gives echo.
-                        Dim arrCmmdSplit() As String = cmmdText.Split(";")
-                        Dim cmmdObj As New Command
-                        For Each tmpCmmd In arrCmmdSplit
-                            If tmpCmmd.StartsWith("name:") Then
-                                Dim cmmdName As String = tmpCmmd
-                                cmmdName = cmmdName.Remove(0, "name:".Length)
-                                cmmdName = cmmdName.Remove(0, 1)
-                                cmmdName = cmmdName.Remove(cmmdName.Length - 1, 1)
-                                cmmdObj.Name = cmmdName
+                        Dim fields() As String = commandText.Split(";")
+                        Dim command As New Command
+                        For Each field In fields
+                            If field.StartsWith("name:") Then
+                                Dim commandName As String = field
+                                commandName = commandName.Remove(0, "name:".Length)
+                                commandName = commandName.Remove(0, 1)
+                                commandName = commandName.Remove(commandName.Length - 1, 1)
+                                command.Name = commandName
                             End If
-                            If tmpCmmd.StartsWith("description:") Then
-                                Dim DescriptionName As String = tmpCmmd
-                                DescriptionName = DescriptionName.Remove(0, "description:".Length)
-                                DescriptionName = DescriptionName.Remove(0, 1)
-                                DescriptionName = DescriptionName.Remove(DescriptionName.Length - 1, 1)
-                                cmmdObj.Description = DescriptionName
+                            If field.StartsWith("description:") Then
+                                Dim descriptionText As String = field
+                                descriptionText = descriptionText.Remove(0, "description:".Length)
+                                descriptionText = descriptionText.Remove(0, 1)
+                                descriptionText = descriptionText.Remove(descriptionText.Length - 1, 1)
+                                command.Description = descriptionText
                             End If
-                            If tmpCmmd.StartsWith("helptext:") Then
-                                Dim HelpTextText As String = tmpCmmd
-                                HelpTextText = HelpTextText.Remove(0, "helptext:".Length)
-                                HelpTextText = HelpTextText.Remove(0, 1)
-                                HelpTextText = HelpTextText.Remove(HelpTextText.Length - 1, 1)
-                                cmmdObj.HelpText = HelpTextText
+                            If field.StartsWith("helptext:") Then
+                                Dim helpText As String = field
+                                helpText = helpText.Remove(0, "helptext:".Length)
+                                helpText = helpText.Remove(0, 1)
+                                helpText = helpText.Remove(helpText.Length - 1, 1)
+                                command.HelpText = helpText
                             End If
-                            If tmpCmmd.StartsWith("usage:") Then
-                                Dim usageText As String = tmpCmmd
+                            If field.StartsWith("usage:") Then
+                                Dim usageText As String = field
                                 usageText = usageText.Remove(0, "usage:".Length)
                                 usageText = usageText.Remove(0, 1)
                                 usageText = usageText.Remove(usageText.Length - 1, 1)
-                                cmmdObj.Usage = usageText
+                                command.Usage = usageText
                             End If
-                            If tmpCmmd.StartsWith("arguments:") Then
-                                Dim argText As String = tmpCmmd
+                            If field.StartsWith("arguments:") Then
+                                Dim argText As String = field
                                 argText = argText.Remove(0, "arguments:".Length)
                                 ' null means no arguments. Otherwise the list loses one character
                                 ' at each end, then each comma-separated item loses its quotes.
@@ -104,14 +104,14 @@ Public Class InfoFile
                                 argText = argText.Remove(0, 1)
                                 argText = argText.Remove(argText.Length - 1, 1)
                                 Dim argSplit() As String = argText.Split(",")
-                                For Each _arg As String In argSplit
-                                    _arg = _arg.Remove(0, 1)
-                                    _arg = _arg.Remove(_arg.Length - 1, 1)
-                                    cmmdObj.Arguments.Add(_arg)
+                                For Each arg As String In argSplit
+                                    arg = arg.Remove(0, 1)
+                                    arg = arg.Remove(arg.Length - 1, 1)
+                                    command.Arguments.Add(arg)
                                 Next
                             End If
                         Next
-                        FinalObject.Commands.Add(cmmdObj)
+                        FinalObject.Commands.Add(command)
                     End If
                 Next
             End If
