@@ -2,7 +2,7 @@ Imports DotNetLib.Common.Util
 Imports DotNetLib.Common.Util.Parsing
 
 ''' <summary>
-''' A few of DotNetLib's jobs on input of its own: a term, an rpf line and a script line.
+''' A few of DotNetLib's parsers on input of their own: a term, an rpf line and a script line.
 ''' </summary>
 Module Program
     Sub Main()

@@ -20,14 +20,14 @@ Namespace Common.Drawing
             Dim webResponse As WebResponse = Nothing
             Try
                 ' Open a connection
-                Dim _WebRequest As WebRequest = WebRequest.Create(sURL)
+                Dim request As WebRequest = WebRequest.Create(sURL)
 
                 ' You can also specify additional header values like 
                 ' the user agent or the referer:
-                _WebRequest.Method = "GET"
+                request.Method = "GET"
 
                 ' Request response:
-                webResponse = _WebRequest.GetResponse()
+                webResponse = request.GetResponse()
 
                 ' Let the DoEvents method let other events to be processed
                 Application.DoEvents()
